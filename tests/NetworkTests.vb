@@ -7,9 +7,12 @@ Public Class NetworkTests
         Arrived = {ArrivedString, SenderIPAddress}
     End Sub
 
-    'Sendet, sobald der Empfänger lauscht (Start tut das in einem eigenen Thread), und pumpt Nachrichten,
+    'Startet den Empfänger auf einem Thread mit Nachrichtenschlange (ohne sie lässt Mono den Timer nicht laufen),
+    'sendet, sobald er lauscht (Start tut das in einem eigenen Thread), und pumpt Nachrichten,
     'bis der Empfänger einen Text meldet oder fünf Sekunden vergangen sind
-    Private Function Arrival(ByVal Send As Func(Of String)) As String()
+    Private Function Arrival(ByVal Start As Action, ByVal Send As Func(Of String)) As String()
+        Application.DoEvents()
+        Start()
         Threading.Thread.Sleep(200)
         Assert.Null(Send())
         Dim Until As Date = Now.AddSeconds(5)
@@ -24,8 +27,7 @@ Public Class NetworkTests
     Public Sub StringArrivesWithoutPrefix()
         Dim Receiver As New NetworkStringConnection1()
         AddHandler Receiver.StringArrived, AddressOf Receive
-        Receiver.Start()
-        Assert.Equal({"Hallo|Welt", "127.0.0.1"}, Arrival(Function() New NetworkStringConnection().SendString("Hallo|Welt", "127.0.0.1", 51252)))
+        Assert.Equal({"Hallo|Welt", "127.0.0.1"}, Arrival(AddressOf Receiver.Start, Function() New NetworkStringConnection().SendString("Hallo|Welt", "127.0.0.1", 51252)))
     End Sub
 
     <Fact>
@@ -34,8 +36,7 @@ Public Class NetworkTests
         Environment.SetEnvironmentVariable("http_proxy", "http://127.0.0.1:" & CType(Echo.LocalEndpoint, Net.IPEndPoint).Port)
         Dim Receiver As New NetworkStringConnection()
         AddHandler Receiver.StringArrived, AddressOf Receive
-        Receiver.Start()
-        Assert.Equal("Hallo", Arrival(Function() New NetworkStringConnection1().SendString("Hallo", "localhost", 5615))?(0))
+        Assert.Equal("Hallo", Arrival(AddressOf Receiver.Start, Function() New NetworkStringConnection1().SendString("Hallo", "localhost", 5615))?(0))
     End Sub
 
     <Fact>
