@@ -4,6 +4,7 @@ Imports System.Net
 Public Class NetworkStringConnection1
     Dim Listener As TcpListener
     Dim Client As TcpClient
+    Dim ListenError As Exception
 
     Dim WithEvents Timer As New Timer
     Public Event StringArrived(ByVal ArrivedString As String, ByVal SenderIPAddress As String)
@@ -27,17 +28,21 @@ Public Class NetworkStringConnection1
     Private Sub Listening()
         Try
             Listener.Start()
+            ListenError = Nothing
         Catch ex As Exception
-
+            ListenError = ex
         End Try
     End Sub
     Public Sub Start()
         Dim NewThread As New System.Threading.Thread(AddressOf Listening)
         NewThread.Start()
+        NewThread.Join()
+        If ListenError IsNot Nothing Then Throw ListenError
         Timer.Interval = 1
         Timer.Start()
     End Sub
     Public Sub Close()
+        Timer.Stop()
         Listener.Stop()
     End Sub
 
@@ -54,6 +59,7 @@ Public Class NetworkStringConnection1
             Dim Writer As New System.IO.StreamWriter(Client.GetStream)
             Writer.Write(IPZ & "|" & Message)
             Writer.Flush()
+            Client.Close()
             Return Nothing
         Catch ex As Exception
             Return ex.Message
@@ -68,7 +74,7 @@ Public Class NetworkStringConnection1
                 Dim Reader As New System.IO.StreamReader(Client.GetStream) 'Der StreamReader erlaubt zeichenweise Lesen - im Gegensatz zum StreamWriter, der Strings schreibt
                 Try
                     'Einlesen des Textes
-                    While Reader.Peek > -1 'Solange noch Text vorhanden...
+                    While Not Reader.EndOfStream 'Solange noch Text vorhanden...
                         Input = Input & Convert.ToChar(Reader.Read).ToString
                     End While
 
@@ -79,6 +85,7 @@ Public Class NetworkStringConnection1
                 Catch ex As Exception
                     MsgBox(ex.Message)
                 End Try
+                Reader.Close()
             End If
         Catch ex As Exception
             MsgBox(ex.Message)

@@ -43,4 +43,48 @@ Public Class NetworkTests
     Public Sub SendWithoutListenerReturnsMessage()
         Assert.NotNull(New NetworkStringConnection().SendString("Hallo", "127.0.0.1"))
     End Sub
+
+    <Fact>
+    Public Sub StartOnPortInUseThrows()
+        Dim Taken As New Net.Sockets.TcpListener(Net.IPAddress.Any, 5616)
+        Taken.Start()
+        Try
+            Assert.Throws(Of Net.Sockets.SocketException)(AddressOf New NetworkStringConnection(5616).Start)
+            Assert.Throws(Of Net.Sockets.SocketException)(AddressOf New NetworkStringConnection1(5616).Start)
+        Finally
+            Taken.Stop()
+        End Try
+    End Sub
+
+    'Nach Close zeigt der Timer keine Fehlermeldungen mehr; geprüft auf einem eigenen Thread,
+    'denn zeigt er sie doch, kehrt dieser nicht zurück
+    <Fact>
+    Public Sub NoErrorBoxesAfterClose()
+        Dim Boxes As Integer = 0
+        Dim Check As New Threading.Thread(
+            Sub()
+                Application.DoEvents()
+                For Each Receiver As Object In {New NetworkStringConnection(5616), New NetworkStringConnection1(5616)}
+                    Receiver.Start()
+                    Receiver.Close()
+                Next
+                Dim Watch As New Timer With {.Interval = 10}
+                AddHandler Watch.Tick,
+                    Sub()
+                        For Each Box As Form In Application.OpenForms.Cast(Of Form).Where(Function(f) f.GetType().Name = "MessageBoxForm").ToList()
+                            Box.Close()
+                            Boxes += 1
+                        Next
+                    End Sub
+                Watch.Start()
+                Dim Until As Date = Now.AddMilliseconds(500)
+                While Now < Until
+                    Application.DoEvents()
+                    Threading.Thread.Sleep(10)
+                End While
+            End Sub) With {.IsBackground = True}
+        Check.Start()
+        Check.Join(5000)
+        Assert.Equal(0, Boxes)
+    End Sub
 End Class
