@@ -8,12 +8,11 @@ Public Class NetworkTests
     End Sub
 
     'Startet den Empfänger auf einem Thread mit Nachrichtenschlange (ohne sie lässt Mono den Timer nicht laufen),
-    'sendet, sobald er lauscht (Start tut das in einem eigenen Thread), und pumpt Nachrichten,
+    'sendet, sobald Start zurückkehrt (dann lauscht er), und pumpt Nachrichten,
     'bis der Empfänger einen Text meldet oder fünf Sekunden vergangen sind
     Private Function Arrival(ByVal Start As Action, ByVal Send As Func(Of String)) As String()
         Application.DoEvents()
         Start()
-        Threading.Thread.Sleep(200)
         Assert.Null(Send())
         Dim Until As Date = Now.AddSeconds(5)
         While Arrived Is Nothing AndAlso Now < Until
