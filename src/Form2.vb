@@ -2,12 +2,12 @@ Imports System.Windows.Forms
 Imports System.Windows.Forms.WebBrowser
 
 Public Class Form2
-    Dim voteUrl1 As String = "http://topofgames.com/index.php?do=votes&id=69616"
+    Dim voteUrl As String = "http://topofgames.com/index.php?do=votes&id=69616"
     Private Sub WebBrowser1_DocumentCompleted(ByVal sender As System.Object, ByVal e As System.Windows.Forms.WebBrowserDocumentCompletedEventArgs) Handles WebBrowser1.DocumentCompleted
     End Sub
 
-    Private Sub Form1_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        WebBrowser1.Navigate(voteUrl1)
+    Private Sub Form2_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        WebBrowser1.Navigate(voteUrl)
         AddHandler WebBrowser1.Navigated, AddressOf WebBrowser1_Navigated
     End Sub
 
@@ -18,7 +18,7 @@ Public Class Form2
         End If
 
         Dim Url As String = e.Url.ToString()
-        If Url = voteUrl1 Then
+        If Url = voteUrl Then
             Exit Sub
         End If
 
