@@ -47,17 +47,17 @@ Public Class NetworkStringConnection
     End Sub
 
     Public Function SendString(ByVal Message As String, ByVal IPAddress As String, Optional ByVal Port As Integer = 55) As String
-        Dim IPZ As String = Nothing
+        Dim OwnIPAddress As String = Nothing
         If IPAddress.StartsWith("192.168.") Or IPAddress = "127.0.0.1" Then
-            IPZ = GetNetworkIP()
+            OwnIPAddress = GetNetworkIP()
         Else
-            IPZ = GetInternetIP()
+            OwnIPAddress = GetInternetIP()
         End If
 
         Try
             Client = New TcpClient(IPAddress, Port)
             Dim Writer As New System.IO.StreamWriter(Client.GetStream)
-            Writer.Write(IPZ & "|" & Message)
+            Writer.Write(OwnIPAddress & "|" & Message)
             Writer.Flush()
             Client.Close()
             Return Nothing
