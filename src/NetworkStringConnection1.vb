@@ -10,9 +10,7 @@ Public Class NetworkStringConnection1
     Public Event StringArrived(ByVal ArrivedString As String, ByVal SenderIPAddress As String)
 
     Private Function GetInternetIP()
-        Dim web_client As Net.WebClient
-        web_client = New Net.WebClient()
-        Return web_client.DownloadString("http://ip.sample-host.example")
+        Return New Net.WebClient().DownloadString("http://ip.sample-host.example")
     End Function
 
     Private Function GetNetworkIP()
